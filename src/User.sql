@@ -1,0 +1,1 @@
+CREATE TABLE [User] (Id int PRIMARY KEY, Password nvarchar(200));
