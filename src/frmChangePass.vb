@@ -66,9 +66,8 @@ Public Class frmChangePass
             sPass = Trim(txtNew1.Text)
             sPass = hash.ComputeHash(sPass, "SHA256", Nothing)
 
-            ' The row updated is the one for iPId, while the old-password check reads the row for
-            ' iUserId.
-            sResult = GLO.ExecuteQuery(iUserId, sConnect, "update [User] set Password='" & sPass & "' where Id=" & iPId)
+            ' The row updated is the one for iUserId, the same row the old-password check reads.
+            sResult = GLO.ExecuteQuery(iUserId, sConnect, "update [User] set Password='" & sPass & "' where Id=" & iUserId)
             ' Only "Error" and "Z" show a message; any other result returns silently.
             Select Case sResult
                 Case "Error"
@@ -78,7 +77,7 @@ Public Class frmChangePass
             End Select
         Catch ex As Exception
             bug.Save(iUserId, sConnect, My.User.Name, Me.Text & "\btnSave_Click", "Sender:" & sender.ToString, _
-                     "", 7, 0, "", True, 0)
+                     ex.Message, 7, 0, "", True, 0)
         End Try
     End Sub
 

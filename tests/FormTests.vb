@@ -83,19 +83,19 @@ Public Class FormTests
     End Sub
 
     <Fact>
-    Public Sub SavesHashOfTrimmedNewPasswordAfterOldPasswordOfUserIdMatches()
+    Public Sub SavesHashOfTrimmedNewPasswordToUserIdAfterItsOldPasswordMatches()
         Open(1, 2, " old ", " new ", "new")
         Assert.Equal("ذخيره", Save())
-        Assert.True(hash.VerifyHash("new", "SHA256", Stored(2)))
-        Assert.True(hash.VerifyHash("old", "SHA256", Stored(1)))
+        Assert.True(hash.VerifyHash("new", "SHA256", Stored(1)))
+        Assert.Equal("", Stored(2))
     End Sub
 
     <Fact>
-    Public Sub SavesWithoutReadingOldPasswordForIdZero()
-        Sql("delete from [User] where Id = 1")
+    Public Sub SavesToUserIdWithoutCheckingOldPasswordForIdZero()
         Open(1, 0, "", "new", "new")
         Assert.Equal("ذخيره", Save())
-        Assert.True(hash.VerifyHash("new", "SHA256", Stored(0)))
+        Assert.True(hash.VerifyHash("new", "SHA256", Stored(1)))
+        Assert.Equal("", Stored(0))
     End Sub
 
     <Fact>
@@ -103,14 +103,14 @@ Public Class FormTests
         Open(1, 2, "old", "new", "other")
         Assert.Equal("خطا", Save())
         Assert.Equal("", Field("txtNew1").Text & Field("txtNew2").Text)
-        Assert.Equal("", Stored(2))
+        Assert.True(hash.VerifyHash("old", "SHA256", Stored(1)))
     End Sub
 
     <Fact>
     Public Sub WrongOldPasswordWritesNothing()
         Open(1, 2, "bad", "new", "new")
         Assert.Equal("ذخيره", Save())
-        Assert.Equal("", Stored(2))
+        Assert.True(hash.VerifyHash("old", "SHA256", Stored(1)))
     End Sub
 
     <Fact>
@@ -135,7 +135,7 @@ Public Class FormTests
     Public Sub F2SavesAndExitCloses()
         Open(1, 0, "", "new", "new")
         Assert.Equal("ذخيره", Closing(Sub() Raise("OnKeyDown", New KeyEventArgs(Keys.F2))))
-        Assert.True(hash.VerifyHash("new", "SHA256", Stored(0)))
+        Assert.True(hash.VerifyHash("new", "SHA256", Stored(1)))
         CType(Field("btnExit"), Button).PerformClick()
         Assert.True(form.IsDisposed)
     End Sub
