@@ -20,7 +20,7 @@ Public Class frmChangePass
         ' Add any initialization after the InitializeComponent() call.
     End Sub
 
-    Private a As New NorvivexIMSClass.clsIMS_Module
+    Private textCheck As New NorvivexIMSClass.clsIMS_Module
     Private Sub frmChangePas_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' The old password is asked for and checked only when iPId is positive; otherwise the new
         ' hash is saved with no check.
@@ -91,6 +91,6 @@ Public Class frmChangePass
     End Sub
 
     Private Sub frmChangePas_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles MyBase.KeyPress
-        Call a.Check_Text(e)
+        Call textCheck.Check_Text(e)
     End Sub
 End Class
